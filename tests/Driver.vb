@@ -37,8 +37,10 @@ Module Driver
                          Try
                              test(main)
                          Finally
-                             OnNextDialog(Sub(f) f.DialogResult = DialogResult.Yes)
-                             main.Close()
+                             If Not main.IsDisposed Then
+                                 OnNextDialog(Sub(f) f.DialogResult = DialogResult.Yes)
+                                 main.Close()
+                             End If
                              ' This takes the quit message that closing frmMain posts.
                              Application.DoEvents()
                          End Try

@@ -18,7 +18,7 @@ Public Class StartTests
     End Sub
 
     <Fact>
-    Sub ExitAsksAndNoKeepsTheWindow()
+    Sub ExitAsksAndOnlyYesEnds()
         WithMain("", Sub(main)
                          Dim prompt As String = Nothing
                          OnNextDialog(Sub(box)
@@ -28,6 +28,10 @@ Public Class StartTests
                          main.mnuFileExit.PerformClick()
                          Assert.Equal("Do you really want to exit '" & main.Text & "' ?", prompt)
                          Assert.True(main.Visible And Not main.IsDisposed)
+
+                         OnNextDialog(Sub(box) box.DialogResult = DialogResult.Yes)
+                         main.Close()
+                         Assert.True(main.IsDisposed)
                      End Sub)
     End Sub
 

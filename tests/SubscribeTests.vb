@@ -54,6 +54,24 @@ Public Class SubscribeTests
     End Sub
 
     <Fact>
+    Sub SlashAStartsSubscribingAtLaunch()
+        Dim server As String = Path.Combine(Data, "auto")
+        Directory.CreateDirectory(Path.Combine(server, "o"))
+        File.WriteAllText(Path.Combine(server, "o", "c1.bin"), "open")
+        Dim folder As String = NewFolder()
+        Dim exe As String = GetType(frmMain).Assembly.Location
+        File.WriteAllText(Path.Combine(Path.GetDirectoryName(exe), "Subscription_Manager.ini"), Channel(1, "http://localhost:8765/feed/auto", folder))
+
+        Using program As Process = Process.Start("mono", """" & exe & """ /a")
+            Try
+                Assert.True(SpinWait.SpinUntil(Function() File.Exists(Path.Combine(folder, "c1.bin")), 30000))
+            Finally
+                program.Kill()
+            End Try
+        End Using
+    End Sub
+
+    <Fact>
     Sub FeedErrorsShowTheirMessagesAndARefusedConnectionStops()
         Dim folder As String = NewFolder()
         WithMain(Channel(1, "http://localhost:8765/feed/none", folder) & Channel(2, "http://localhost:8765/abcd/a1.bin", folder) &
