@@ -1,8 +1,8 @@
 Imports System.Reflection
 Imports System.Threading
 
-' Drives the program as its user does: the INI beside the test host, frmMain shown on a thread
-' of its own, its controls clicked, and each modal dialog answered from a timer.
+' Drives the program as its user does: the INI beside the test host, frmMain shown on the UI
+' thread, its controls clicked, and each modal dialog answered from a timer.
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 Module Driver
