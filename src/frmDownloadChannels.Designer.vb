@@ -30,6 +30,7 @@ Partial Class frmDownloadChannels
         Me.colLabel = New System.Windows.Forms.DataGridViewTextBoxColumn()
         Me.colAtomUrl = New System.Windows.Forms.DataGridViewTextBoxColumn()
         Me.colSaveTo = New System.Windows.Forms.DataGridViewTextBoxColumn()
+        Me.colAutoDelete = New System.Windows.Forms.DataGridViewCheckBoxColumn()
         Me.colAutoDeleteHours = New System.Windows.Forms.DataGridViewTextBoxColumn()
         CType(Me.dgvChannels, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.SuspendLayout()
@@ -38,12 +39,12 @@ Partial Class frmDownloadChannels
         '
         Me.dgvChannels.AllowUserToAddRows = False
         Me.dgvChannels.AllowUserToDeleteRows = False
-        Me.dgvChannels.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.colEnable, Me.colLabel, Me.colAtomUrl, Me.colSaveTo, Me.colAutoDeleteHours})
+        Me.dgvChannels.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.colEnable, Me.colLabel, Me.colAtomUrl, Me.colSaveTo, Me.colAutoDelete, Me.colAutoDeleteHours})
         Me.dgvChannels.RowHeadersVisible = False
         Me.dgvChannels.RowTemplate.Height = 21
         Me.dgvChannels.Location = New System.Drawing.Point(12, 12)
         Me.dgvChannels.Name = "dgvChannels"
-        Me.dgvChannels.Size = New System.Drawing.Size(706, 150)
+        Me.dgvChannels.Size = New System.Drawing.Size(796, 150)
         Me.dgvChannels.TabIndex = 0
         '
         'btnPortal
@@ -57,7 +58,7 @@ Partial Class frmDownloadChannels
         '
         'btnOK
         '
-        Me.btnOK.Location = New System.Drawing.Point(542, 202)
+        Me.btnOK.Location = New System.Drawing.Point(632, 202)
         Me.btnOK.Name = "btnOK"
         Me.btnOK.Size = New System.Drawing.Size(85, 24)
         Me.btnOK.TabIndex = 2
@@ -67,7 +68,7 @@ Partial Class frmDownloadChannels
         'btnCancel
         '
         Me.btnCancel.DialogResult = System.Windows.Forms.DialogResult.Cancel
-        Me.btnCancel.Location = New System.Drawing.Point(633, 202)
+        Me.btnCancel.Location = New System.Drawing.Point(723, 202)
         Me.btnCancel.Name = "btnCancel"
         Me.btnCancel.Size = New System.Drawing.Size(85, 24)
         Me.btnCancel.TabIndex = 3
@@ -98,6 +99,12 @@ Partial Class frmDownloadChannels
         Me.colSaveTo.Name = "colSaveTo"
         Me.colSaveTo.Width = 180
         '
+        'colAutoDelete
+        '
+        Me.colAutoDelete.HeaderText = "Delete old files"
+        Me.colAutoDelete.Name = "colAutoDelete"
+        Me.colAutoDelete.Width = 90
+        '
         'colAutoDeleteHours
         '
         Me.colAutoDeleteHours.HeaderText = "Delete after (hours)"
@@ -110,7 +117,7 @@ Partial Class frmDownloadChannels
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 12.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.CancelButton = Me.btnCancel
-        Me.ClientSize = New System.Drawing.Size(730, 238)
+        Me.ClientSize = New System.Drawing.Size(820, 238)
         Me.Controls.Add(Me.btnCancel)
         Me.Controls.Add(Me.btnOK)
         Me.Controls.Add(Me.btnPortal)
@@ -132,5 +139,6 @@ Partial Class frmDownloadChannels
     Friend WithEvents colLabel As System.Windows.Forms.DataGridViewTextBoxColumn
     Friend WithEvents colAtomUrl As System.Windows.Forms.DataGridViewTextBoxColumn
     Friend WithEvents colSaveTo As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents colAutoDelete As System.Windows.Forms.DataGridViewCheckBoxColumn
     Friend WithEvents colAutoDeleteHours As System.Windows.Forms.DataGridViewTextBoxColumn
 End Class

@@ -20,6 +20,7 @@ Public Class frmDownloadChannels
             GetPrivateProfileString("CH" & i, "SaveTo", Application.StartupPath & "\from_WIS-VALVABEX", strTemp, strTemp.Capacity, strIniFilePath)
 
             dgvChannels.Rows.Add(New Object() {GetPrivateProfileInt("CH" & i, "Enable", 0, strIniFilePath) = 1, strLabel, strAtomUrl, strTemp.ToString, _
+                                              GetPrivateProfileInt("CH" & i, "AutoDelete", 0, strIniFilePath) = 1, _
                                               GetPrivateProfileInt("CH" & i, "AutoDeleteHours", 48, strIniFilePath)})
         Next i
     End Sub
@@ -44,7 +45,8 @@ Public Class frmDownloadChannels
                 WritePrivateProfileString("CH" & i, "Label", "" & .Cells(1).Value, strIniFilePath)
                 WritePrivateProfileString("CH" & i, "AtomUrl", "" & .Cells(2).Value, strIniFilePath)
                 WritePrivateProfileString("CH" & i, "SaveTo", "" & .Cells(3).Value, strIniFilePath)
-                WritePrivateProfileString("CH" & i, "AutoDeleteHours", "" & .Cells(4).Value, strIniFilePath)
+                WritePrivateProfileString("CH" & i, "AutoDelete", IIf(.Cells(4).Value = True, "1", "0"), strIniFilePath)
+                WritePrivateProfileString("CH" & i, "AutoDeleteHours", "" & .Cells(5).Value, strIniFilePath)
             End With
         Next i
 

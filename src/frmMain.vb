@@ -37,7 +37,7 @@ Public Class frmMain
     ''' </summary>
     Dim recCH_INFO(6) As CH_INFO
 
-    Private downloadClient As New WebClient
+    Private WithEvents downloadClient As New WebClient
 
     Private Sub mnuToolsOption_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuToolsOption.Click
         If blnSubscribe = True Then
@@ -109,19 +109,19 @@ Public Class frmMain
         ' from them.
         Call ReadIniFile()
 
-        Call UpdateDownloadChannelsStatusPanel()
-
-        mnuFileSubscribe.Enabled = True
-        mnuFileUnsubscribe.Enabled = False
-        btnSubscribe.Enabled = True
-        btnUnsubscribe.Enabled = False
-
         If Not My.Computer.FileSystem.DirectoryExists(strTmpPath) Then
             My.Computer.FileSystem.CreateDirectory(strTmpPath)
         End If
         If Not My.Computer.FileSystem.DirectoryExists(Application.StartupPath & "\from_WIS-VALVABEX") Then
             My.Computer.FileSystem.CreateDirectory(Application.StartupPath & "\from_WIS-VALVABEX")
         End If
+
+        Call UpdateDownloadChannelsStatusPanel()
+
+        mnuFileSubscribe.Enabled = True
+        mnuFileUnsubscribe.Enabled = False
+        btnSubscribe.Enabled = True
+        btnUnsubscribe.Enabled = False
 
         lblStatusBar.Text = "To start downloading, click [Subscribe] button."
 
@@ -418,9 +418,9 @@ Public Class frmMain
 
                         If My.Computer.FileSystem.FileExists(strSavedfullPath & ".temp") Then
                             ' RenameFile takes a bare file name as its second argument, hence the
-                            ' name-only strSavedFilePath. Downloading to ".temp" first means the
-                            ' final name appears only after a completed transfer, and the
-                            ' existence check above skips only those.
+                            ' name-only strSavedFilePath. downloadClient_DownloadFileCompleted
+                            ' deletes a failed or cancelled transfer under either name, so the
+                            ' existence check above skips only completed ones.
                             My.Computer.FileSystem.RenameFile(strSavedfullPath & ".temp", strSavedFilePath)
                         End If
 
@@ -459,11 +459,12 @@ Public Class frmMain
 
                 downloaded_fileInfo = My.Computer.FileSystem.GetFileInfo(strOldFilePath)
 
-                ' This deletes every file in the folder, not only downloaded ones, whose last
-                ' write falls in or before the cutoff minute. Example: 48 hours at 12:00 on day 3
-                ' gives a cutoff of 12:00 on day 1, and a file written at 11:59 that day gives 1
-                ' and is deleted. With 0 hours every file goes, including this pass's downloads.
-                If DateDiff(DateInterval.Minute, downloaded_fileInfo.LastWriteTime, dtmEnableDate) >= 0 Then
+                ' With AutoDelete 1, this deletes every file in the folder, not only downloaded
+                ' ones, whose last write falls in or before the cutoff minute. Example: 48 hours at
+                ' 12:00 on day 3 gives a cutoff of 12:00 on day 1, and a file written at 11:59 that
+                ' day gives 1 and is deleted. With 0 hours every file goes, including this pass's
+                ' downloads.
+                If recCH_INFO(CH).AutoDelete = 1 And DateDiff(DateInterval.Minute, downloaded_fileInfo.LastWriteTime, dtmEnableDate) >= 0 Then
                     File.Delete(strOldFilePath)
                 End If
 
@@ -507,19 +508,23 @@ Public Class frmMain
         End If
 
         'Start Download
-        downloadClient.DownloadFileAsync(sourceUri, strDestination)
+        downloadClient.DownloadFileAsync(sourceUri, strDestination, strDestination)
 
     End Sub
 
     Private Sub downloadClient_DownloadProgressChanged(ByVal sender As Object, ByVal e As DownloadProgressChangedEventArgs)
     End Sub
 
-    Private Sub downloadClient_DownloadFileCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.AsyncCompletedEventArgs)
+    Private Sub downloadClient_DownloadFileCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.AsyncCompletedEventArgs) Handles downloadClient.DownloadFileCompleted
         If e.Error Is Nothing Then
-            If e.Cancelled = True Then
+            If e.Cancelled = False Then
                 Exit Sub
             End If
         End If
+        ' A failed or cancelled transfer leaves a partial file, as ".temp" or, once the wait in
+        ' DownloadFromWis has ended and renamed it, under its final name.
+        File.Delete(e.UserState)
+        File.Delete(Path.ChangeExtension(e.UserState, Nothing))
     End Sub
 
     Private Sub CancelDownload()

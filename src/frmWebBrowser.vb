@@ -1,13 +1,13 @@
 Public Class frmWebBrowser
 
-    Private Sub WebBrowser1_Navigated(ByVal sender As Object, ByVal e As System.Windows.Forms.WebBrowserNavigatedEventArgs) Handles WebBrowser1.Navigated
+    Private Sub WebBrowser1_DocumentCompleted(ByVal sender As Object, ByVal e As System.Windows.Forms.WebBrowserDocumentCompletedEventArgs) Handles WebBrowser1.DocumentCompleted
         Dim strURL As String
         Dim strTmp As String
         Dim strDoc As String
         Dim atomURLfile As String
         Dim i, j, ii, jj, kk As Integer
         atomURLfile = Application.StartupPath + "\tmp\atomURL.txt"
-        ' Deleted on every navigation so the file exists only once a subscription page has been
+        ' Deleted on every loaded page so the file exists only once a subscription page has been
         ' read, never from an earlier page or run.
         If My.Computer.FileSystem.FileExists(Application.StartupPath + "\tmp\atomURL.txt") Then
             My.Computer.FileSystem.DeleteFile(atomURLfile, Microsoft.VisualBasic.FileIO.UIOption.OnlyErrorDialogs, Microsoft.VisualBasic.FileIO.RecycleOption.DeletePermanently)
@@ -27,6 +27,10 @@ Public Class frmWebBrowser
                         Exit For
                     End If
                 Next
+                ' A page without "atomURL" holds no feed address: the browser stays open.
+                If ii = 0 Then
+                    Exit Sub
+                End If
                 ' The feed address is the text between the first two double quotes after the first
                 ' "atomURL" in the page source.
                 strTmp = Chr(34)

@@ -46,15 +46,17 @@ Public Class DialogTests
         WithMain("", Sub(main)
                          OnNextDialog(Sub(f)
                                           Dim dialog As frmDownloadChannels = f
-                                          Assert.Equal({"Download 2", "48"}, {CStr(dialog.dgvChannels(1, 1).Value), CStr(dialog.dgvChannels(4, 1).Value)})
+                                          Assert.Equal({"Download 2", "48"}, {CStr(dialog.dgvChannels(1, 1).Value), CStr(dialog.dgvChannels(5, 1).Value)})
                                           dialog.dgvChannels(0, 1).Value = True
                                           dialog.dgvChannels(1, 1).Value = "Gamma"
                                           dialog.dgvChannels(2, 1).Value = "http://localhost:8765/feed/none"
                                           dialog.dgvChannels(3, 1).Value = folder
+                                          dialog.dgvChannels(4, 1).Value = True
                                           dialog.btnOK.PerformClick()
                                       End Sub)
                          main.mnuToolsDownloadChannels.PerformClick()
                          Assert.Equal({"Gamma", "Ready To Download", "1 files in this folder"}, {Cell(main, 1, 2), Cell(main, 2, 2), Cell(main, 4, 2)})
+                         Assert.Contains("AutoDelete=1", File.ReadAllText(IniPath))
 
                          File.WriteAllText(Path.Combine(Application.StartupPath, "tmp", "atomURL.txt"), "http://localhost:8765/feed/from-portal")
                          Dim taken As String = Nothing

@@ -23,15 +23,19 @@ Public Class SubscribeTests
         File.WriteAllText(Path.Combine(server, "a1.bin"), "account")
         File.WriteAllText(Path.Combine(server, "o", "b1.bin"), "open")
         Dim folder As String = NewFolder("old.txt", "recent.txt")
+        Dim keep As String = NewFolder("old.txt")
         File.SetLastWriteTime(Path.Combine(folder, "old.txt"), Now.AddHours(-49))
+        File.SetLastWriteTime(Path.Combine(keep, "old.txt"), Now.AddHours(-49))
 
-        WithMain("[Account]" & vbLf & "UserID=user" & vbLf & "Password=secret" & vbLf & Channel(1, "http://localhost:8765/feed/abcd", folder),
+        WithMain("[Account]" & vbLf & "UserID=user" & vbLf & "Password=secret" & vbLf & Channel(1, "http://localhost:8765/feed/abcd", folder) & "AutoDelete=1" & vbLf &
+                 Channel(2, "http://localhost:8765/feed/abcd", keep),
                  Sub(main)
                      main.btnSubscribe.PerformClick()
                      Assert.Equal("account", File.ReadAllText(Path.Combine(folder, "a1.bin")))
                      Assert.Equal("open", File.ReadAllText(Path.Combine(folder, "b1.bin")))
                      Assert.Empty(Directory.GetFiles(folder, "*.temp"))
                      Assert.False(File.Exists(Path.Combine(folder, "old.txt")))
+                     Assert.True(File.Exists(Path.Combine(keep, "old.txt")))
                      Assert.Equal({"Done and waiting for next process...", "3 files in this folder"}, {Cell(main, 2, 1), Cell(main, 4, 1)})
                      Assert.True(main.Timer1.Enabled And Not main.btnSubscribe.Enabled And main.mnuFileUnsubscribe.Enabled)
 
@@ -72,10 +76,13 @@ Public Class SubscribeTests
     End Sub
 
     <Fact>
-    Sub FeedErrorsShowTheirMessagesAndARefusedConnectionStops()
+    Sub FeedErrorsShowTheirMessagesAFailedFileIsNotKeptAndARefusedConnectionStops()
         Dim folder As String = NewFolder()
+        Dim failed As String = NewFolder()
+        Directory.CreateDirectory(Path.Combine(Data, "fail"))
+        File.WriteAllText(Path.Combine(Data, "fail", "f1.bin"), "account")
         WithMain(Channel(1, "http://localhost:8765/feed/none", folder) & Channel(2, "http://localhost:8765/abcd/a1.bin", folder) &
-                 Channel(3, "http://localhost:1/feed/abcd", folder),
+                 Channel(3, "http://localhost:8765/feed/fail", failed) & Channel(4, "http://localhost:1/feed/abcd", folder),
                  Sub(main)
                      Dim messages As New List(Of String)
                      Dim answer As Action(Of Form) = Nothing
@@ -89,6 +96,8 @@ Public Class SubscribeTests
                      Assert.Equal({"Check atomURL of Channel 1", "Check your account information.", "Check your Internet Connection or Proxy setting."}, messages)
                      Assert.True(main.btnSubscribe.Enabled)
                      Assert.True(WaitFor(Function() Not main.Timer1.Enabled, 3))
+                     ' Without an account the file answers 401: neither its name nor ".temp" stays.
+                     Assert.True(WaitFor(Function() Directory.GetFiles(failed).Length = 0, 5))
                  End Sub)
     End Sub
 
