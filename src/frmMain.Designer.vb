@@ -30,7 +30,7 @@ Partial Class frmMain
         Me.ToolStripMenuItem1 = New System.Windows.Forms.ToolStripSeparator()
         Me.mnuFileExit = New System.Windows.Forms.ToolStripMenuItem()
         Me.mnuTools = New System.Windows.Forms.ToolStripMenuItem()
-        Me.mnuToolsDeleteRecentFiles = New System.Windows.Forms.ToolStripMenuItem()
+        Me.mnuToolsDeleteDataFiles = New System.Windows.Forms.ToolStripMenuItem()
         Me.mnuToolsDownloadChannels = New System.Windows.Forms.ToolStripMenuItem()
         Me.mnuToolsOption = New System.Windows.Forms.ToolStripMenuItem()
         Me.mnuHelp = New System.Windows.Forms.ToolStripMenuItem()
@@ -91,16 +91,16 @@ Partial Class frmMain
         '
         'mnuTools
         '
-        Me.mnuTools.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuToolsDeleteRecentFiles, Me.mnuToolsDownloadChannels, Me.mnuToolsOption})
+        Me.mnuTools.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuToolsDeleteDataFiles, Me.mnuToolsDownloadChannels, Me.mnuToolsOption})
         Me.mnuTools.Name = "mnuTools"
         Me.mnuTools.Size = New System.Drawing.Size(44, 20)
         Me.mnuTools.Text = "&Tools"
         '
-        'mnuToolsDeleteRecentFiles
+        'mnuToolsDeleteDataFiles
         '
-        Me.mnuToolsDeleteRecentFiles.Name = "mnuToolsDeleteRecentFiles"
-        Me.mnuToolsDeleteRecentFiles.Size = New System.Drawing.Size(174, 22)
-        Me.mnuToolsDeleteRecentFiles.Text = "Delete data files..."
+        Me.mnuToolsDeleteDataFiles.Name = "mnuToolsDeleteDataFiles"
+        Me.mnuToolsDeleteDataFiles.Size = New System.Drawing.Size(174, 22)
+        Me.mnuToolsDeleteDataFiles.Text = "Delete data files..."
         '
         'mnuToolsDownloadChannels
         '
@@ -235,7 +235,7 @@ Partial Class frmMain
     Friend WithEvents MenuStrip1 As System.Windows.Forms.MenuStrip
     Friend WithEvents mnuFile As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mnuTools As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents mnuToolsDeleteRecentFiles As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuToolsDeleteDataFiles As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mnuToolsDownloadChannels As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mnuToolsOption As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mnuHelp As System.Windows.Forms.ToolStripMenuItem

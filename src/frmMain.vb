@@ -215,7 +215,7 @@ Public Class frmMain
             Dim strInputStatus As String = ""
             Dim strInputAtomURL As String = recCH_INFO(i).AtomUrl
             Dim strInputSaveTo As String = recCH_INFO(i).SaveTo
-            Dim strInputBox As String
+            Dim strInputNumberOfFiles As String
 
             ' Status is derived only here: 1 means enabled with a feed URL, -1 means disabled with
             ' a URL, and -2 means no URL. An Enable value other than 0 or 1 matches no branch and
@@ -242,21 +242,21 @@ Public Class frmMain
             ' -1, so StartSubscribe skips it.
             If recCH_INFO(i).Status = 1 Then
                 Try
-                    strInputBox = System.IO.Directory.GetFiles(recCH_INFO(i).SaveTo).Length & " files in this folder"
+                    strInputNumberOfFiles = System.IO.Directory.GetFiles(recCH_INFO(i).SaveTo).Length & " files in this folder"
 
                 Catch ex As Exception
-                    strInputBox = "Device not ready!"
+                    strInputNumberOfFiles = "Device not ready!"
                     strInputStatus = "Disabled"
                     recCH_INFO(i).Status = -1
 
                 End Try
             Else
-                strInputBox = ""
+                strInputNumberOfFiles = ""
             End If
 
             ' Rows must stay in channel order because other methods address a channel's cells as
             ' row CH - 1.
-            dgvChannelStatus.Rows.Add(New Object() {i, recCH_INFO(i).Label, strInputStatus, strInputSaveTo, strInputBox})
+            dgvChannelStatus.Rows.Add(New Object() {i, recCH_INFO(i).Label, strInputStatus, strInputSaveTo, strInputNumberOfFiles})
 
         Next i
 
@@ -286,7 +286,7 @@ Public Class frmMain
         dgvChannelStatus.Update()
 
         If blnSubscribe = True Then
-            ' This path must match strWISPath in DownloadFromWis.
+            ' This path must match strDownloadListPath in DownloadFromWis.
             downloadFileName = Application.StartupPath & "\" & "tmp" & "\downloadfile_ch" & CH & ".txt"
             ' No otherwise, downloaded files remain in the folder.
 
@@ -366,16 +366,16 @@ Public Class frmMain
             Dim intLoop As Integer
             Dim strD_flag As String
             Dim strSavedfullPath As String
-            Dim strSavedFilePath As String
-            Dim strWISPath As String = Application.StartupPath & "\" & "tmp" & "\downloadfile_ch" & CH & ".txt"
+            Dim strSavedFileName As String
+            Dim strDownloadListPath As String = Application.StartupPath & "\" & "tmp" & "\downloadfile_ch" & CH & ".txt"
 
-            If My.Computer.FileSystem.FileExists(strWISPath) = False Then
+            If My.Computer.FileSystem.FileExists(strDownloadListPath) = False Then
                 dgvChannelStatus(2, CH - 1).Value = "No file to download"
                 dgvChannelStatus.Update()
                 Exit Sub
             Else
                 Dim urllist() As String
-                urllist = System.IO.File.ReadAllLines(strWISPath)
+                urllist = System.IO.File.ReadAllLines(strDownloadListPath)
 
                 If urllist.Length = 0 Then
                     dgvChannelStatus(2, CH - 1).Value = "No file to download"
@@ -394,7 +394,7 @@ Public Class frmMain
                         ' character, or a line shorter than 28, sends them.
                         strD_flag = Mid(urllist(intLoop), 28, 1)
                         strSavedfullPath = recCH_INFO(CH).SaveTo & "\" & Path.GetFileName(urllist(intLoop))
-                        strSavedFilePath = Path.GetFileName(urllist(intLoop))
+                        strSavedFileName = Path.GetFileName(urllist(intLoop))
 
                         If Not My.Computer.FileSystem.FileExists(strSavedfullPath) Then
                             If strD_flag = "o" Then
@@ -418,10 +418,10 @@ Public Class frmMain
 
                         If My.Computer.FileSystem.FileExists(strSavedfullPath & ".temp") Then
                             ' RenameFile takes a bare file name as its second argument, hence the
-                            ' name-only strSavedFilePath. downloadClient_DownloadFileCompleted
+                            ' name-only strSavedFileName. downloadClient_DownloadFileCompleted
                             ' deletes a failed or cancelled transfer under either name, so the
                             ' existence check above skips only completed ones.
-                            My.Computer.FileSystem.RenameFile(strSavedfullPath & ".temp", strSavedFilePath)
+                            My.Computer.FileSystem.RenameFile(strSavedfullPath & ".temp", strSavedFileName)
                         End If
 
                         ' This is checked after each file so Unsubscribe ends the loop before the
@@ -620,7 +620,7 @@ Public Class frmMain
         End If
     End Sub
 
-    Private Sub mnuToolsDeleteRecentFiles_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuToolsDeleteRecentFiles.Click
+    Private Sub mnuToolsDeleteDataFiles_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuToolsDeleteDataFiles.Click
         Dim result As DialogResult = frmDeleteDataFiles.ShowDialog()
 
         For i = 1 To 5

@@ -89,7 +89,7 @@ Public Class DialogTests
                                           dialog.btnDelete.PerformClick()
                                           If answer = DialogResult.No Then dialog.btnCancel.PerformClick()
                                       End Sub)
-                         main.mnuToolsDeleteRecentFiles.PerformClick()
+                         main.mnuToolsDeleteDataFiles.PerformClick()
                          Assert.Equal(If(answer = DialogResult.No, 2, 0), Directory.GetFiles(first).Length)
                      Next
                      Assert.Equal("0 files in this folder", Cell(main, 4, 1))
