@@ -287,8 +287,8 @@ Public Class frmMain
 
         If blnSubscribe = True Then
             ' This path must match strDownloadListPath in DownloadFromWis.
-            downloadFileName = Application.StartupPath & "\" & "tmp" & "\downloadfile_ch" & CH & ".txt"
-            ' No otherwise, downloaded files remain in the folder.
+            downloadFileName = strTmpPath & "\downloadfile_ch" & CH & ".txt"
+            ' The old list is deleted first, so a failed fetch leaves no list behind.
 
             If My.Computer.FileSystem.FileExists(downloadFileName) Then
                 My.Computer.FileSystem.DeleteFile(downloadFileName)
@@ -317,9 +317,8 @@ Public Class frmMain
                 ' without one sets it to Nothing, so the next request is unconditional.
                 recCH_INFO(CH).ETag = webClient.ResponseHeaders("ETag")
 
-                Dim fs As Byte() = downloadByte
                 ' The body is decoded as UTF-8 whatever charset the server declares.
-                Dim down_txt = System.Text.Encoding.GetEncoding("utf-8").GetString(fs)
+                Dim down_txt = System.Text.Encoding.GetEncoding("utf-8").GetString(downloadByte)
 
                 ' The file is overwritten, and each line of the body is later treated as one file
                 ' URL.
@@ -367,7 +366,7 @@ Public Class frmMain
             Dim strD_flag As String
             Dim strSavedfullPath As String
             Dim strSavedFileName As String
-            Dim strDownloadListPath As String = Application.StartupPath & "\" & "tmp" & "\downloadfile_ch" & CH & ".txt"
+            Dim strDownloadListPath As String = strTmpPath & "\downloadfile_ch" & CH & ".txt"
 
             If My.Computer.FileSystem.FileExists(strDownloadListPath) = False Then
                 dgvChannelStatus(2, CH - 1).Value = "No file to download"
@@ -605,15 +604,13 @@ Public Class frmMain
     End Sub
 
     Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
-        Dim dtmNow As Date = Now
-
         If blnSubscribe = False Then
             ' This also stops the timer when an error cleared blnSubscribe mid-pass and
             ' StartSubscribe re-enabled the timer at the end.
             Timer1.Enabled = False
 
         Else
-            If dtmNow > dtmNextProcessTime Then
+            If Now > dtmNextProcessTime Then
                 Call StartSubscribe()
 
             End If

@@ -9,7 +9,7 @@ Public Class frmWebBrowser
         atomURLfile = Application.StartupPath + "\tmp\atomURL.txt"
         ' Deleted on every loaded page so the file exists only once a subscription page has been
         ' read, never from an earlier page or run.
-        If My.Computer.FileSystem.FileExists(Application.StartupPath + "\tmp\atomURL.txt") Then
+        If My.Computer.FileSystem.FileExists(atomURLfile) Then
             My.Computer.FileSystem.DeleteFile(atomURLfile, Microsoft.VisualBasic.FileIO.UIOption.OnlyErrorDialogs, Microsoft.VisualBasic.FileIO.RecycleOption.DeletePermanently)
         End If
         strURL = WebBrowser1.Url.ToString
@@ -40,7 +40,6 @@ Public Class frmWebBrowser
                         Exit For
                     End If
                 Next
-                strTmp = Chr(34)
                 For j = kk + 1 To Len(strDoc)
                     If Mid(strDoc, j, Len(strTmp)) = strTmp Then
                         jj = j
